@@ -1,0 +1,118 @@
+Imports System.IO
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private Sub writeOutRecords(fname As String, ticketDate As Date, writeHeader As Boolean, fileRow As String, finalRecord As Boolean, Optional ifspath As String = "")
+        Dim tmpFile = String.Format("{0}\{1}", My.Computer.FileSystem.SpecialDirectories.Temp, fname)
+        Dim filePath As String = Nothing
+
+        Dim headerRow1 As String, headerRow2 As String
+
+        headerRow2 = "Item Vendor #,Item Vendor Name,Receipt Date,Contract,Scale Tkt,BOL #,Net Lbs,Net Bushels,Gross Price, Gross Amt , Prem , Total Disc , Net Value ,MST, MST Disc ,TW, TW Disc ,DMG, DMG Disc ,HT DMG, HT DMG Disc ,FM, FM Disc , Rocks Disc , Bugs Disc , Sour Disc , Cofo Disc , Musty Disc , Heat Disc ,Vehicle #,Lot #,Splits,Vomitox,,,,,,,,"
+
+        ' Single-buyer files use a fixed vendor in the first header row. Multi files take the
+        ' vendor and company from settings.
+        If _fileType <> "Multi" Then
+            headerRow1 = String.Format(",,,Ticket Date,{0},,,521415,PRAIRIE GRAIN COMPANY,,,,,Grades,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,", ticketDate.ToShortDateString())
+        Else
+            headerRow1 = String.Format(",,,Ticket Date,{0},,,{1},{2},,,,,Grades,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,", ticketDate.ToShortDateString(), My.Settings.vendor, My.Settings.companyName)
+        End If
+
+        If writeHeader Then
+            ' The writer is opened only when writeHeader is True, so the first call for a file
+            ' must pass True. Any existing temp file with this name is overwritten.
+            valeroFile = New StreamWriter(tmpFile)
+            valeroFile.WriteLine(headerRow1)
+            valeroFile.WriteLine(headerRow2)
+        End If
+
+        ' Empty rows are skipped unless this is the final call, which writes the empty row and
+        ' then closes the file.
+        If fileRow = "" And Not finalRecord Then Return
+        valeroFile.WriteLine(fileRow)
+        valeroFile.Flush()
+
+        If finalRecord Then
+            valeroFile.Flush()
+            valeroFile.Close()
+
+            ' _fileType must be one of these five values, or filePath stays Nothing and the move
+            ' below fails.
+            Select Case _fileType
+                Case "Alcorn"
+                    filePath = String.Format("{0}\{1}", My.Settings.alcornPath, Path.GetFileName(tmpFile))
+                Case "Greenfield"
+                    filePath = String.Format("{0}\{1}", My.Settings.greenfieldPath, Path.GetFileName(tmpFile))
+                Case "Guardian"
+                    filePath = String.Format("{0}\{1}", My.Settings.guardianPath, Path.GetFileName(tmpFile))
+                Case "Valero"
+                    filePath = String.Format("{0}\{1}", My.Settings.valeroPath, Path.GetFileName(tmpFile))
+                Case "Multi"
+                    filePath = String.Format("{0}\converted\{1}", My.Settings.terminalFiles, Path.GetFileName(tmpFile))
+            End Select
+
+            If _fileType <> "Multi" Then
+                ' Overwrite is True, so a file with the same name in the destination is replaced.
+                My.Computer.FileSystem.MoveFile(tmpFile, filePath, True)
+            Else
+                My.Computer.FileSystem.MoveFile(tmpFile, filePath, True)
+
+                Dim ftpCmds As String = String.Format("{0}\ticket.ftps", My.Computer.FileSystem.SpecialDirectories.Temp)
+                Dim logFile As String = String.Format("{0}\ticket.log", My.Computer.FileSystem.SpecialDirectories.Temp)
+                Dim ftpBat As String = String.Format("{0}\ticket.bat", My.Computer.FileSystem.SpecialDirectories.Temp)
+
+                Dim ftpCmdWriter As StreamWriter = New StreamWriter(ftpCmds)
+                Dim ftpBatWriter As StreamWriter = New StreamWriter(ftpBat)
+
+                With ftpCmdWriter
+                    .WriteLine((String.Format("open {0}", My.Settings.system)))
+                    .WriteLine()
+                    .WriteLine((String.Format("user {0}", My.Settings.userid, My.Settings.password)))
+                    .WriteLine((String.Format("{0}", My.Settings.password)))
+                    .WriteLine((String.Format("cd {0}", ifspath)))
+                    ' The local full path is uploaded under its bare file name into the ifspath
+                    ' directory.
+                    .WriteLine((String.Format("put ""{0}"" ""{1}""", filePath, Path.GetFileName(filePath))))
+                    .WriteLine(("quit"))
+                    .Close()
+                End With
+
+                With ftpBatWriter
+                    ' The ftp output is appended to the log rather than replacing it.
+                    .WriteLine((String.Format("ftp -s:""{0}"" >> {1}", ftpCmds, logFile)))
+                    .Close()
+                End With
+
+                Dim p As Process = New Process()
+                Dim psi As ProcessStartInfo = New ProcessStartInfo(ftpBat)
+                psi.WindowStyle = ProcessWindowStyle.Hidden
+                psi.CreateNoWindow = True
+                p.StartInfo = psi
+                p.Start()
+                ' Waiting for the batch to exit ensures the log is complete before it is read.
+                p.WaitForExit()
+
+                Dim logReader As StreamReader = New StreamReader(logFile)
+                Dim log As String = logReader.ReadToEnd()
+                logReader.Close()
+
+                ' Success is judged only by this text in the ftp output. If it is absent, the
+                ' script files are kept, and delete failures are ignored.
+                If log.Contains("File transfer completed successfully.") Then
+                    Try
+                        File.Delete(ftpCmds)
+                    Catch ex As Exception
+
+                    End Try
+
+                    Try
+                        File.Delete(ftpBat)
+                    Catch ex As Exception
+                    End Try
+                End If
+
+            End If
+        End If
+    End Sub
+End Class
