@@ -3,6 +3,51 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Converts the picked CSV with its terminal's layout into one row per ticket, in the order of
+    ''' headerRow2. The individual buttons pass their terminal as type; Multi files are named after
+    ''' their terminal, so ALCORN.csv uses the vtsite ALCORN.
+    ''' </summary>
+    Private Sub parseFile(fname As String, type As String)
+        _fileType = type
+        Dim terminal As String = If(type = "Multi", Path.GetFileNameWithoutExtension(fname), type)
+        Dim dateCol As Long = findLayout(terminal, "ticketDate")
+        If dateCol = -1 Then
+            MsgBox(String.Format("There is no layout for terminal {0}.", terminal))
+            Return
+        End If
+
+        ' Item Vendor Name is the company, inserted after the vendor. Heat Disc has no field, so
+        ' its "" gives -1 and an empty cell, as does any field the layout leaves unmapped.
+        Dim fields() As String = {"vendor", "ticketDate", "contractNumber", "ticketNumber", "bol", "netLBS", "netBu",
+                                  "grossPrice", "grossAmt", "premAmt", "totalDisc", "netValue", "MST", "MSTdisc", "TW", "TWdisc",
+                                  "DMG", "DMGdisc", "HTdmg", "HTdmgDisc", "FM", "FMdisc", "Rockdisc", "Bugdisc", "SourDisc",
+                                  "CofoDisc", "MustDisc", "", "Vechicle", "LotRef", "Splits", "Vomitox"}
+        Dim firstTicket As Boolean = True
+        Dim ticketDate As Date
+
+        Using parser As FileIO.TextFieldParser = My.Computer.FileSystem.OpenTextFieldParser(fname, ",")
+            While Not parser.EndOfData
+                Dim cells() As String = parser.ReadFields()
+                ' Only lines whose ticketDate cell is a date are tickets; headings are skipped.
+                If cells Is Nothing OrElse dateCol >= cells.Length OrElse Not IsDate(cells(dateCol)) Then Continue While
+
+                Dim row As New List(Of String)
+                For Each field As String In fields
+                    Dim col As Long = findLayout(terminal, field)
+                    row.Add(If(col >= 0 AndAlso col < cells.Length, cells(col), ""))
+                Next
+                row.Insert(1, _company)
+
+                If firstTicket Then ticketDate = CDate(cells(dateCol))
+                writeOutRecords(Path.GetFileName(fname), ticketDate, firstTicket, String.Join(",", row), False)
+                firstTicket = False
+            End While
+        End Using
+
+        writeOutRecords(Path.GetFileName(fname), ticketDate, firstTicket, "", True, findLayout(terminal, "IFSPath"))
+    End Sub
+
     Private Sub writeOutRecords(fname As String, ticketDate As Date, writeHeader As Boolean, fileRow As String, finalRecord As Boolean, Optional ifspath As String = "")
         Dim tmpFile = String.Format("{0}\{1}", My.Computer.FileSystem.SpecialDirectories.Temp, fname)
         Dim filePath As String = Nothing
