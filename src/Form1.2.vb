@@ -45,6 +45,8 @@ Partial Public Class Form1
             End While
         End Using
 
+        ' The final call closes and places the file; with no ticket it opens it too, so the file
+        ' holds the header rows alone.
         writeOutRecords(Path.GetFileName(fname), ticketDate, firstTicket, "", True, findLayout(terminal, "IFSPath"))
     End Sub
 
