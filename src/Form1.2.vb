@@ -23,6 +23,10 @@ Partial Public Class Form1
                                   "grossPrice", "grossAmt", "premAmt", "totalDisc", "netValue", "MST", "MSTdisc", "TW", "TWdisc",
                                   "DMG", "DMGdisc", "HTdmg", "HTdmgDisc", "FM", "FMdisc", "Rockdisc", "Bugdisc", "SourDisc",
                                   "CofoDisc", "MustDisc", "", "Vechicle", "LotRef", "Splits", "Vomitox"}
+        Dim columns As New List(Of Long)
+        For Each field As String In fields
+            columns.Add(findLayout(terminal, field))
+        Next
         Dim firstTicket As Boolean = True
         Dim ticketDate As Date
 
@@ -33,8 +37,7 @@ Partial Public Class Form1
                 If cells Is Nothing OrElse dateCol >= cells.Length OrElse Not IsDate(cells(dateCol)) Then Continue While
 
                 Dim row As New List(Of String)
-                For Each field As String In fields
-                    Dim col As Long = findLayout(terminal, field)
+                For Each col As Long In columns
                     row.Add(If(col >= 0 AndAlso col < cells.Length, cells(col), ""))
                 Next
                 row.Insert(1, _company)
