@@ -38,9 +38,9 @@ Partial Public Class Form1
 
                 Dim row As New List(Of String)
                 For Each col As Long In columns
-                    row.Add(If(col >= 0 AndAlso col < cells.Length, cells(col), ""))
+                    row.Add(csvCell(If(col >= 0 AndAlso col < cells.Length, cells(col), "")))
                 Next
-                row.Insert(1, _company)
+                row.Insert(1, csvCell(_company))
 
                 If firstTicket Then ticketDate = CDate(cells(dateCol))
                 writeOutRecords(Path.GetFileName(fname), ticketDate, firstTicket, String.Join(",", row), False)
@@ -52,6 +52,14 @@ Partial Public Class Form1
         ' holds the header rows alone.
         writeOutRecords(Path.GetFileName(fname), ticketDate, firstTicket, "", True, findLayout(terminal, "IFSPath"))
     End Sub
+
+    ''' <summary>
+    ''' Quotes a cell that holds a comma or a quote, so that it stays one column of the row.
+    ''' </summary>
+    Private Shared Function csvCell(text As String) As String
+        If text.Contains(",") OrElse text.Contains("""") Then Return """" & text.Replace("""", """""") & """"
+        Return text
+    End Function
 
     Private Sub writeOutRecords(fname As String, ticketDate As Date, writeHeader As Boolean, fileRow As String, finalRecord As Boolean, Optional ifspath As String = "")
         Dim tmpFile = String.Format("{0}\{1}", My.Computer.FileSystem.SpecialDirectories.Temp, fname)
@@ -66,7 +74,7 @@ Partial Public Class Form1
         If _fileType <> "Multi" Then
             headerRow1 = String.Format(",,,Ticket Date,{0},,,521415,PRAIRIE GRAIN COMPANY,,,,,Grades,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,", ticketDate.ToShortDateString())
         Else
-            headerRow1 = String.Format(",,,Ticket Date,{0},,,{1},{2},,,,,Grades,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,", ticketDate.ToShortDateString(), My.Settings.vendor, My.Settings.companyName)
+            headerRow1 = String.Format(",,,Ticket Date,{0},,,{1},{2},,,,,Grades,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,", ticketDate.ToShortDateString(), My.Settings.vendor, csvCell(My.Settings.companyName))
         End If
 
         If writeHeader Then
@@ -119,7 +127,7 @@ Partial Public Class Form1
                     .WriteLine((String.Format("open {0}", My.Settings.system)))
                     .WriteLine()
                     .WriteLine((String.Format("user {0}", My.Settings.userid, My.Settings.password)))
-                    .WriteLine((String.Format("{0}", My.Settings.password)))
+                    .WriteLine((String.Format("{0}", settings.unprotectPassword(My.Settings.password))))
                     .WriteLine((String.Format("cd {0}", ifspath)))
                     ' The local full path is uploaded under its bare file name into the ifspath
                     ' directory.
@@ -129,8 +137,8 @@ Partial Public Class Form1
                 End With
 
                 With ftpBatWriter
-                    ' The ftp output is appended to the log rather than replacing it.
-                    .WriteLine((String.Format("ftp -s:""{0}"" >> {1}", ftpCmds, logFile)))
+                    ' The ftp output replaces the log, so that only this upload's result is read.
+                    .WriteLine((String.Format("ftp -s:""{0}"" > ""{1}""", ftpCmds, logFile)))
                     .Close()
                 End With
 

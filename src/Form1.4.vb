@@ -100,14 +100,14 @@ Partial Public Class Form1
     ''' Rebuilds terminalLayouts from the vterminal table, one entry per row.
     ''' </summary>
     Private Sub getSetupFiles()
+        Dim connection As OleDbConnection = Nothing
+        Dim myReader As OleDbDataReader = Nothing
         Try
             ' A new dictionary replaces the old one, so layouts from an earlier load are gone even
             ' if this load fails partway.
             terminalLayouts = New Dictionary(Of String, String())()
             Dim sql As String
-            Dim connection As OleDbConnection
             Dim command As OleDbCommand
-            Dim myReader As OleDbDataReader
             sql =
                 String.Format(
                     "select vtsite,vtrdate,vtvend,vtctno,vttkno,vtbol,vtnlbs,vtnbu,vtgprice,vtgamt,vtpremamt,vttotdsc,vtnetval,vtmst,vtmstdsc,vttw,vttwdsc,vtdmg,vtdmgdsc,vthtdmg,vthtdsc,vtfm,vtfmdsc,vtrkdsc,vtbgdsc,vtsrdsc,vtcofodsc,vtheatdsc,vtvhcl,vtlotref,vtpath,vtsplits,vtvom from vterminal")
@@ -203,6 +203,10 @@ Partial Public Class Form1
             ' Any failure shows the full exception text, and rows read before it stay in
             ' terminalLayouts.
             MsgBox(ex.ToString)
+        Finally
+            ' The reader and the connection are closed whether the load ends or stops partway.
+            If myReader IsNot Nothing Then myReader.Close()
+            If connection IsNot Nothing Then connection.Close()
         End Try
     End Sub
 

@@ -67,7 +67,7 @@ Partial Public Class Form1
             If .system <> "" Then
                 ' The connection string is built, and getSetupFiles called, only when a system
                 ' name is saved. Values are trimmed and the library name is upper-cased.
-                conn = "Provider=IBMDA400;Data Source=" & Trim(.system) & ";Default Collection=" & Trim(.datalib).ToUpper() & ";User ID=" & Trim(.userid) & ";Password=" & Trim(.password) & ";Block Size=128"
+                conn = "Provider=IBMDA400;Data Source=" & Trim(.system) & ";Default Collection=" & Trim(.datalib).ToUpper() & ";User ID=" & Trim(.userid) & ";Password=" & Trim(settings.unprotectPassword(.password)) & ";Block Size=128"
                 getSetupFiles()
             End If
 
@@ -158,6 +158,7 @@ Partial Public Class Form1
         If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
             loadsettings()
         End If
+        frm.Dispose()
     End Sub
 
 End Class

@@ -8,8 +8,8 @@ Public Class settings
             .Greenfield = CheckGreenfield.Checked
             .Guardian = CheckGuardian.Checked
             .Alcorn = CheckAlcorn.Checked
-            ' Export paths are trimmed before saving. Company, system, library, user, password and
-            ' terminal-files values are stored exactly as typed.
+            ' Export paths are trimmed before saving. Company, system, library, user and
+            ' terminal-files values are stored exactly as typed, the password protected for the user.
             .alcornPath = TextAlcornPath.Text.Trim
             .greenfieldPath = TextGreenfieldPath.Text.Trim
             .guardianPath = TextGuardianPath.Text.Trim
@@ -19,7 +19,7 @@ Public Class settings
             .system = TextSystem.Text
             .datalib = TextDataLibrary.Text
             .userid = TextUserID.Text
-            .password = TextPassword.Text
+            .password = protectPassword(TextPassword.Text)
             .terminalFiles = TextTerminalFiles.Text
             ' Save writes the values out before the dialog closes, so a caller that sees OK can
             ' read them straight away.
@@ -48,7 +48,7 @@ Public Class settings
             ' MaxLength only limits typing. A longer stored user ID or library still loads in
             ' full.
             TextUserID.Text = .userid
-            TextPassword.Text = .password
+            TextPassword.Text = unprotectPassword(.password)
             TextDataLibrary.Text = .datalib
             TextTerminalFiles.Text = .terminalFiles
         End With
@@ -59,6 +59,26 @@ Public Class settings
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
     End Sub
+
+    ''' <summary>
+    ''' Encrypts the password for the current user, so that the settings file does not hold it in
+    ''' plain text.
+    ''' </summary>
+    Friend Shared Function protectPassword(password As String) As String
+        Return Convert.ToBase64String(ProtectedData.Protect(Encoding.UTF8.GetBytes(password), Nothing, DataProtectionScope.CurrentUser))
+    End Function
+
+    ''' <summary>
+    ''' Gives back the password that protectPassword stored. A password saved before it was
+    ''' protected is still plain text, and is given back as it is.
+    ''' </summary>
+    Friend Shared Function unprotectPassword(stored As String) As String
+        Try
+            Return Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(stored), Nothing, DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return stored
+        End Try
+    End Function
 
     Private Sub settings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         loadSettings()

@@ -28,6 +28,10 @@ Namespace Global.System.Data.OleDb
         Public Sub Open()
             Connection.Open()
         End Sub
+
+        Public Sub Close()
+            Connection.Close()
+        End Sub
     End Class
 
     Public Class OleDbCommand
@@ -53,6 +57,10 @@ Namespace Global.System.Data.OleDb
         Public Function Read() As Boolean
             Return reader.Read()
         End Function
+
+        Public Sub Close()
+            reader.Close()
+        End Sub
 
         Default Public ReadOnly Property Item(name As String) As Object
             Get

@@ -35,7 +35,7 @@ Public Class Form1Tests
     End Function
 
     Private Sub PointAtStandIn()
-        saved.system = "localhost" : saved.datalib = "grainlib" : saved.userid = "scale" : saved.password = "scale"
+        saved.system = "localhost" : saved.datalib = "grainlib" : saved.userid = "scale" : saved.password = settings.protectPassword("scale")
     End Sub
 
     ' The program's start and its pull, each message box they show closed as a user would.
@@ -101,6 +101,12 @@ Public Class Form1Tests
         PointAtStandIn()
         Using form = Started()
             Assert.Equal({"ALCORN", "Alcorn", "GUARDIAN", "Greenfield", "Guardian", "Valero"}, Layouts(form).Keys.OrderBy(Function(k) k, StringComparer.Ordinal))
+            ' Each load closes its connection, so reloads leave no more open than the one pooled.
+            CallPrivate(form, "getSetupFiles") : CallPrivate(form, "getSetupFiles")
+            Using other As New Npgsql.NpgsqlConnection("Host=localhost;Username=scale;Password=scale;Pooling=false")
+                other.Open()
+                Assert.InRange(CLng(New Npgsql.NpgsqlCommand("select count(*) from pg_stat_activity where usename = current_user and pid <> pg_backend_pid()", other).ExecuteScalar()), 0L, 1L)
+            End Using
         End Using
     End Sub
 
@@ -163,6 +169,7 @@ Public Class Form1Tests
         Assert.Equal("NEW COOP", saved.companyName)
         Assert.True(saved.valero)
         Assert.Equal("localhost", saved.system)
+        Assert.DoesNotContain("scale", saved.password)
     End Sub
 
     <Fact>
@@ -184,14 +191,14 @@ Public Class Form1Tests
     Public Sub PullAlcornFileConvertsTheTicketsWithItsLayout()
         PointAtStandIn()
         Dim picked As String = Path.Combine(Folder("picked"), "alcorn-1214.csv")
-        File.WriteAllLines(picked, {Heading, Ticket, "", Ticket.Replace("10021", "10022")})
+        File.WriteAllLines(picked, {Heading, Ticket, "", Ticket.Replace("10021", "10022"), Ticket.Replace("52340", """52,340""")})
         Using form = Started()
             Pull(form, picked, "Alcorn")
         End Using
         Dim lines() As String = File.ReadAllLines(Path.Combine(work, "alcorn", "alcorn-1214.csv"))
         Assert.StartsWith(String.Format(",,,Ticket Date,{0},,,521415,PRAIRIE GRAIN COMPANY,", New Date(2026, 12, 14).ToShortDateString()), lines(0))
         Assert.StartsWith("Item Vendor #,Item Vendor Name,Receipt Date,", lines(1))
-        Assert.Equal({Converted, Converted.Replace("10021", "10022"), ""}, lines.Skip(2))
+        Assert.Equal({Converted, Converted.Replace("10021", "10022"), Converted.Replace("52340", """52,340"""), ""}, lines.Skip(2))
     End Sub
 
     <Theory>
@@ -229,6 +236,8 @@ Public Class Form1Tests
         Assert.Equal(Converted, lines(2))
         Dim convertedPath As String = String.Format("{0}\converted\ALCORN.csv", saved.terminalFiles)
         Assert.Equal({"open localhost", "", "user scale", "scale", "cd /tickets/alcorn", String.Format("put ""{0}"" ""ALCORN.csv""", convertedPath), "quit"}, File.ReadAllLines(script))
+        Dim temp As String = Microsoft.VisualBasic.FileIO.SpecialDirectories.Temp
+        Assert.Equal({String.Format("ftp -s:""{0}\ticket.ftps"" > ""{0}\ticket.log""", temp)}, File.ReadAllLines(Path.Combine(temp, "ticket.bat")))
     End Sub
 
     <Fact>
