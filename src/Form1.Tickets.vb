@@ -80,20 +80,20 @@ Partial Public Class Form1
         If writeHeader Then
             ' The writer is opened only when writeHeader is True, so the first call for a file
             ' must pass True. Any existing temp file with this name is overwritten.
-            valeroFile = New StreamWriter(tmpFile)
-            valeroFile.WriteLine(headerRow1)
-            valeroFile.WriteLine(headerRow2)
+            convertedFile = New StreamWriter(tmpFile)
+            convertedFile.WriteLine(headerRow1)
+            convertedFile.WriteLine(headerRow2)
         End If
 
         ' Empty rows are skipped unless this is the final call, which writes the empty row and
         ' then closes the file.
         If fileRow = "" And Not finalRecord Then Return
-        valeroFile.WriteLine(fileRow)
-        valeroFile.Flush()
+        convertedFile.WriteLine(fileRow)
+        convertedFile.Flush()
 
         If finalRecord Then
-            valeroFile.Flush()
-            valeroFile.Close()
+            convertedFile.Flush()
+            convertedFile.Close()
 
             ' _fileType must be one of these five values, or filePath stays Nothing and the move
             ' below fails.

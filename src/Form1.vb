@@ -12,7 +12,7 @@ Partial Public Class Form1
     Dim _company As String = "SAMPLE COOPERATIVE"
 
     Dim conn As String
-    Dim valeroFile As StreamWriter
+    Dim convertedFile As StreamWriter
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

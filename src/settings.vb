@@ -84,7 +84,7 @@ Public Class settings
         loadSettings()
     End Sub
 
-    Private Sub ButtonBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBrowseAlcorn.Click
+    Private Sub ButtonBrowseAlcorn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBrowseAlcorn.Click
         With New FolderBrowserDialog
             ' Cancelling the folder picker leaves the existing path text untouched.
             If (.ShowDialog = DialogResult.OK) Then
