@@ -3,8 +3,6 @@ Imports System.Data.OleDb
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
     ''' <summary>
     ''' Returns Long -1 when the terminal or the field name is not found, otherwise a Long position.
     ''' The exception is "IFSPath", which returns the path as a String, so callers get Object and
@@ -13,11 +11,10 @@ Partial Public Class Form1
     Private Function findLayout(terminal As String, tField As String)
         ' Lookup is exact and case-sensitive and does not trim, so terminal must match the trimmed
         ' vtsite text.
-        Dim terminalKey As String = terminal
         Dim result As Long = -1
-        If terminalLayouts.ContainsKey(terminalKey) Then
+        If terminalLayouts.ContainsKey(terminal) Then
             'value is array of field location
-            Dim values() As String = terminalLayouts.Item(terminalKey)
+            Dim values() As String = terminalLayouts.Item(terminal)
             ' Field names must match exactly, including the spelling "Vechicle", and an unknown
             ' name falls through to -1.
             Select Case tField
@@ -108,10 +105,8 @@ Partial Public Class Form1
             terminalLayouts = New Dictionary(Of String, String())()
             Dim sql As String
             Dim command As OleDbCommand
-            sql =
-                String.Format(
-                    "select vtsite,vtrdate,vtvend,vtctno,vttkno,vtbol,vtnlbs,vtnbu,vtgprice,vtgamt,vtpremamt,vttotdsc,vtnetval,vtmst,vtmstdsc,vttw,vttwdsc,vtdmg,vtdmgdsc,vthtdmg,vthtdsc,vtfm,vtfmdsc,vtrkdsc,vtbgdsc,vtsrdsc,vtcofodsc,vtheatdsc,vtvhcl,vtlotref,vtpath,vtsplits,vtvom from vterminal")
-            connection = New OleDb.OleDbConnection(conn)
+            sql = "select vtsite,vtrdate,vtvend,vtctno,vttkno,vtbol,vtnlbs,vtnbu,vtgprice,vtgamt,vtpremamt,vttotdsc,vtnetval,vtmst,vtmstdsc,vttw,vttwdsc,vtdmg,vtdmgdsc,vthtdmg,vthtdsc,vtfm,vtfmdsc,vtrkdsc,vtbgdsc,vtsrdsc,vtcofodsc,vtheatdsc,vtvhcl,vtlotref,vtpath,vtsplits,vtvom from vterminal"
+            connection = New OleDbConnection(conn)
             command = New OleDbCommand(sql)
             command.Connection = connection
             If connection.State <> ConnectionState.Open Then

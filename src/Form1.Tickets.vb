@@ -124,21 +124,21 @@ Partial Public Class Form1
                 Dim ftpBatWriter As StreamWriter = New StreamWriter(ftpBat)
 
                 With ftpCmdWriter
-                    .WriteLine((String.Format("open {0}", My.Settings.system)))
+                    .WriteLine(String.Format("open {0}", My.Settings.system))
                     .WriteLine()
-                    .WriteLine((String.Format("user {0}", My.Settings.userid, My.Settings.password)))
-                    .WriteLine((String.Format("{0}", settings.unprotectPassword(My.Settings.password))))
-                    .WriteLine((String.Format("cd {0}", ifspath)))
+                    .WriteLine(String.Format("user {0}", My.Settings.userid))
+                    .WriteLine(settings.unprotectPassword(My.Settings.password))
+                    .WriteLine(String.Format("cd {0}", ifspath))
                     ' The local full path is uploaded under its bare file name into the ifspath
                     ' directory.
-                    .WriteLine((String.Format("put ""{0}"" ""{1}""", filePath, Path.GetFileName(filePath))))
-                    .WriteLine(("quit"))
+                    .WriteLine(String.Format("put ""{0}"" ""{1}""", filePath, Path.GetFileName(filePath)))
+                    .WriteLine("quit")
                     .Close()
                 End With
 
                 With ftpBatWriter
                     ' The ftp output replaces the log, so that only this upload's result is read.
-                    .WriteLine((String.Format("ftp -s:""{0}"" > ""{1}""", ftpCmds, logFile)))
+                    .WriteLine(String.Format("ftp -s:""{0}"" > ""{1}""", ftpCmds, logFile))
                     .Close()
                 End With
 
